@@ -26,5 +26,6 @@ Public Class FileTypeTests
         Assert.Equal("AndroidThemeStudio.DTSTheme", Registry.ClassesRoot.OpenSubKey(".DTSTheme").GetValue(""))
         Assert.Equal("Android Theme Studio Project File", Registry.ClassesRoot.OpenSubKey("AndroidThemeStudio.DTSTheme").GetValue(""))
         Assert.Equal(ProgramFolder & "\Droid Theme Studio.exe ""%l"" ", Registry.ClassesRoot.OpenSubKey("AndroidThemeStudio.DTSTheme\shell\open\command").GetValue(""))
+        Assert.NotNull(Registry.ClassesRoot.OpenSubKey("AndroidThemeStudio.DTSTheme\DefaultIcon"))
     End Sub
 End Class

@@ -26,7 +26,7 @@ Module Main
         ' The command uses the folder this helper runs from, so Droid Theme Studio.exe must sit
         ' beside it. "%l" passes the clicked file's long path, quoted so paths with spaces stay
         ' one argument.
-        My.Computer.Registry.ClassesRoot.CreateSubKey("AndroidThemeStudio.DTSTheme\shell\open\command").SetValue("", (Application.StartupPath) + "\Droid Theme Studio.exe ""%l"" ", Microsoft.Win32.RegistryValueKind.String)
+        My.Computer.Registry.ClassesRoot.CreateSubKey("AndroidThemeStudio.DTSTheme\shell\open\command").SetValue("", Application.StartupPath + "\Droid Theme Studio.exe ""%l"" ", Microsoft.Win32.RegistryValueKind.String)
         My.Computer.Registry.ClassesRoot.CreateSubKey("AndroidThemeStudio.DTSTheme\DefaultIcon").SetValue("", "", Microsoft.Win32.RegistryValueKind.String)
     End Sub
     Sub Main()
